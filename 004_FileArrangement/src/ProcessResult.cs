@@ -1,0 +1,9 @@
+namespace FileArrangement
+{
+	public class ProcessResult
+	{
+		public string Source { get; set; }
+
+		public string Destination { get; set; }
+	}
+}

@@ -1,0 +1,6 @@
+namespace FileArrangement.Plugins {
+	public interface IGeneral {
+		void Load();
+		void UnLoad();
+	}
+}

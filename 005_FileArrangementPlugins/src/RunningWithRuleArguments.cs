@@ -1,0 +1,14 @@
+using Velnelia;
+
+namespace FileArrangement.Plugins {
+	public class RunningWithRuleArguments : EffectArguments {
+		public RunningWithRuleArguments( IMessageOutput output, bool previewMode, string name, string sourceDirectory )
+			: base( output, previewMode ) {
+			this.Name = name;
+			this.SourceDirectory = sourceDirectory;
+		}
+
+		public string Name { get; private set; }
+		public string SourceDirectory { get; private set; }
+	}
+}

@@ -1,0 +1,8 @@
+namespace FileArrangement.Plugins.Common
+{
+    public enum UnWantedFileManipulation
+    {
+        Cancel,
+        DeleteSource,
+    }
+}

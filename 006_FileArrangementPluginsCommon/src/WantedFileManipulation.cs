@@ -1,0 +1,8 @@
+namespace FileArrangement.Plugins.Common
+{
+    public enum WantedFileManipulation
+    {
+        None,
+        ReName,
+    }
+}

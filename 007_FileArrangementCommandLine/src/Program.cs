@@ -4,7 +4,7 @@ using System.IO;
 using Mozzarella.Utility;
 using Velnelia;
 using Velnelia.IO;
-using Weltato.Common.Serialization;
+using Yaowi.Common.Serialization;
 
 namespace FileArrangement.CommandLine
 {

@@ -1,0 +1,5 @@
+namespace Velnelia {
+	public interface IMessageOutput {
+		void WriteLine(string message);
+	}
+}

@@ -607,13 +607,13 @@ Public Class BrowseList
     End Sub
 
     Private Sub PictureDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureDelete.Click
-        ' Each pass removes the current SelectedItem and then reads the selection count again.
-        ' Removing an item changes SelectedItems, so a For Each over that collection would
-        ' fail partway. ItemRemoved is raised once per removed entry.
-        While ListBox1.SelectedItems.Count > 0
-            ListBox1.Items.Remove(ListBox1.SelectedItem)
+        ' The selection is copied first: removing an item changes SelectedItems (under Mono it
+        ' clears the whole selection), so a For Each over that collection would fail partway.
+        ' ItemRemoved is raised once per removed entry.
+        For Each Item As Object In New ArrayList(ListBox1.SelectedItems)
+            ListBox1.Items.Remove(Item)
             RaiseEvent ItemRemoved(Me, e)
-        End While
+        Next
     End Sub
 
     Private Sub PictureEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureEdit.Click

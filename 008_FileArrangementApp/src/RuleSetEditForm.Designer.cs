@@ -87,7 +87,7 @@ namespace FileArrangement.App
 			// SourceDirectoriesBrowseList
 			// 
 			this.SourceDirectoriesBrowseList.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D;
-			this.SourceDirectoriesBrowseList.BrowseType = BrowseList.BrowseList.BrowseTypes.Directories;
+			this.SourceDirectoriesBrowseList.BrowseType = BrowseList.BrowseList.BrowseTypes.Folder;
 			this.SourceDirectoriesBrowseList.Caption = "処理元ディレクトリ(&S)";
 			this.SourceDirectoriesBrowseList.CaptionFont = new System.Drawing.Font("MS UI Gothic", 9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(128)));
 			this.SourceDirectoriesBrowseList.CaptionForeColor = System.Drawing.SystemColors.ControlText;

@@ -2,7 +2,6 @@ using Velnelia.IO.FileManipulation;
 using Velnelia.Windows.Forms.AutoGeneration;
 using System.Windows.Forms;
 using Velnelia.Windows.Forms;
-using FileArrangement.Plugins.AutoGeneration;
 using FileArrangement.Plugins;
 
 namespace FileArrangement.App

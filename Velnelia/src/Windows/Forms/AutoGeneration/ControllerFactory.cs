@@ -1,0 +1,31 @@
+namespace Velnelia.Windows.Forms.AutoGeneration {
+	using System;
+
+	/// <summary>
+	/// 対象を扱える最初のファクトリがコントローラを作る、ファクトリの連鎖。
+	/// </summary>
+	public abstract class ControllerFactory {
+		private ControllerFactory Next;
+
+		/// <summary>
+		/// 次のファクトリをつなぎ、そのファクトリを返す。
+		/// </summary>
+		public ControllerFactory SetNext(ControllerFactory next) {
+			this.Next = next;
+			return next;
+		}
+
+		public Controller Create(object target) {
+			if(this.IsTarget(target)) {
+				return this.DoCreate(target);
+			}
+			if(this.Next == null) {
+				throw new ArgumentException("コントローラを作れません: " + target.GetType().FullName);
+			}
+			return this.Next.Create(target);
+		}
+
+		protected abstract bool IsTarget(object target);
+		protected abstract Controller DoCreate(object target);
+	}
+}

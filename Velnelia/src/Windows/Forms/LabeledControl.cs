@@ -19,6 +19,7 @@ namespace Velnelia.Windows.Forms {
 			this.Table.RowStyles.Add(new RowStyle(SizeType.Percent, 100F));
 			this.TitleLabel.AutoSize = true;
 			this.TitleLabel.Anchor = AnchorStyles.Left;
+			this.TitleLabel.Margin = Padding.Empty;
 			this.Table.Controls.Add(this.TitleLabel, 0, 0);
 			this.Controls.Add(this.Table);
 			this.Size = new Size(150, 44);
@@ -60,6 +61,7 @@ namespace Velnelia.Windows.Forms {
 			}
 			this.Content = content;
 			content.Dock = DockStyle.Fill;
+			content.Margin = Padding.Empty;
 			this.Table.Controls.Add(content, 0, 1);
 		}
 	}

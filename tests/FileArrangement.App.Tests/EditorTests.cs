@@ -61,8 +61,7 @@ namespace FileArrangement.App.Tests
 
             helper.ClipBoard.Value = new OrCondition { new RegExCondition { Pattern = "x" } };
             ClickButton(control, "貼り付け追加");
-            ToolStripItem firstRemove = All<ToolStrip>(control).SelectMany(strip => strip.Items.Cast<ToolStripItem>()).First(item => item.Text == "削除");
-            firstRemove.PerformClick();
+            ClickButton(control, "削除");
             controller.UpdateToTarget();
 
             Assert.Equal(2, and.Count);

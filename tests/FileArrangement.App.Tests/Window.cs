@@ -19,18 +19,6 @@ namespace FileArrangement.App.Tests
             return target.GetType().GetMethod(name, BindingFlags.NonPublic | BindingFlags.Instance, null, arguments.Select(a => a.GetType()).ToArray(), null).Invoke(target, arguments);
         }
 
-        public static T Find<T>(Control parent, Func<T, bool> match) where T : Control
-        {
-            foreach (Control child in parent.Controls)
-            {
-                T found = child as T;
-                if (found != null && match(found)) return found;
-                found = Find(child, match);
-                if (found != null) return found;
-            }
-            return null;
-        }
-
         public static void ClickButton(Control parent, string text)
         {
             foreach (ToolStrip strip in All<ToolStrip>(parent))

@@ -101,8 +101,7 @@ namespace Yaowi.Common.Serialization
         {
             foreach (PropertyInfo property in type.GetProperties(BindingFlags.Public | BindingFlags.Instance))
             {
-                if (property.CanRead && property.CanWrite && property.GetIndexParameters().Length == 0
-                    && property.GetGetMethod() != null && property.GetSetMethod() != null)
+                if (property.GetIndexParameters().Length == 0 && property.GetGetMethod() != null && property.GetSetMethod() != null)
                 {
                     yield return property;
                 }

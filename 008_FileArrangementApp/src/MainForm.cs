@@ -416,7 +416,7 @@ namespace FileArrangement.App
 
         private void ExitToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            Application.Exit();
+            this.Close();
         }
 
         private void RegisterExtensionToolStripMenuItem_Click(object sender, EventArgs e)

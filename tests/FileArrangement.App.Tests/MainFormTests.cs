@@ -131,7 +131,7 @@ namespace FileArrangement.App.Tests
                 info.Item.TargetEntry = TargetEntry.FilesRecursive;
                 info.Item.Rules[0].Name = "renamed";
                 info.Modified = true;
-                form.Close();
+                Click(form, "ExitToolStripMenuItem");
             }
             using (MainForm form = Open())
             {

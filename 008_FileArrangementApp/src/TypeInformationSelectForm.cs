@@ -11,7 +11,6 @@ namespace FileArrangement.App
     public class TypeInformationSelectForm : Form
     {
         private readonly ListBox TypeInformationsListBox = new ListBox() { Dock = DockStyle.Fill, IntegralHeight = false };
-        private readonly Label DescriptionLabel = new Label() { Dock = DockStyle.Bottom, Height = 36 };
         private readonly OKCancelPanel OKCancelPanel1 = new OKCancelPanel() { Dock = DockStyle.Bottom };
 
         public TypeInformationSelectForm()
@@ -19,18 +18,13 @@ namespace FileArrangement.App
             this.ClientSize = new System.Drawing.Size(400, 360);
             this.StartPosition = FormStartPosition.CenterParent;
             this.Controls.Add(this.TypeInformationsListBox);
-            this.Controls.Add(this.DescriptionLabel);
             this.Controls.Add(this.OKCancelPanel1);
             this.Result = new List<TypeInformation>();
 
-            this.OKCancelPanel1.OKButton.Click += delegate { this.Accept(); };
-            this.OKCancelPanel1.CancelButton.Click += delegate { this.DialogResult = DialogResult.Cancel; };
-            this.TypeInformationsListBox.DoubleClick += delegate { this.Accept(); };
-            this.TypeInformationsListBox.SelectedIndexChanged += delegate
-            {
-                TypeInformation selected = this.TypeInformationsListBox.SelectedItem as TypeInformation;
-                this.DescriptionLabel.Text = selected == null ? string.Empty : selected.Description;
-            };
+            this.OKCancelPanel1.OKButton.Text = "OK(&O)";
+            this.OKCancelPanel1.OKButton.Click += new EventHandler(this.okCancelPanel1_OKButton_Click);
+            this.OKCancelPanel1.CancelButton.Text = "Cancel(&C)";
+            this.OKCancelPanel1.CancelButton.Click += new EventHandler(this.okCancelPanel1_CancelButton_Click);
         }
 
         public SelectionMode SelectionMode
@@ -47,7 +41,7 @@ namespace FileArrangement.App
             this.TypeInformationsListBox.Items.AddRange(typeInformations.ToArray());
         }
 
-        private void Accept()
+        private void okCancelPanel1_OKButton_Click(object sender, EventArgs e)
         {
             this.Result.Clear();
             foreach (TypeInformation typeInformation in this.TypeInformationsListBox.SelectedItems)
@@ -55,6 +49,11 @@ namespace FileArrangement.App
                 this.Result.Add(typeInformation);
             }
             this.DialogResult = DialogResult.OK;
+        }
+
+        private void okCancelPanel1_CancelButton_Click(object sender, EventArgs e)
+        {
+            this.DialogResult = DialogResult.Cancel;
         }
     }
 }

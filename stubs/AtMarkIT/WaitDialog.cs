@@ -28,7 +28,7 @@ namespace AtMarkIT.Windows.Forms
 
         public bool IsAborting { get; private set; }
 
-        public string MainMsg { get { return MainLabel.Text; } set { MainLabel.Text = value; Text = value; } }
+        public string MainMsg { get { return MainLabel.Text; } set { MainLabel.Text = value; } }
         public string SubMsg { get { return SubLabel.Text; } set { SubLabel.Text = value; } }
         public string ProgressMsg { get { return ProgressLabel.Text; } set { ProgressLabel.Text = value; } }
         public int ProgressMin { get { return Progress.Minimum; } set { Progress.Minimum = value; } }

@@ -44,7 +44,7 @@ namespace Yaowi.Common.Serialization
                 return Convert.ChangeType(element.Value, type, CultureInfo.InvariantCulture);
             }
 
-            object value = Activator.CreateInstance(type, true);
+            object value = Activator.CreateInstance(type);
             IList list = value as IList;
             if (list != null)
             {

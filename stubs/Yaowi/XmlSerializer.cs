@@ -82,7 +82,7 @@ namespace Yaowi.Common.Serialization
     {
         public static bool IsSimple(Type type)
         {
-            return type.IsPrimitive || type.IsEnum || type == typeof(string) || type == typeof(decimal) || type == typeof(DateTime);
+            return type.IsPrimitive || type.IsEnum || type == typeof(string);
         }
 
         public static Type GetItemType(Type listType)

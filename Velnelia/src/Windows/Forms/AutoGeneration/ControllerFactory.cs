@@ -1,6 +1,4 @@
 namespace Velnelia.Windows.Forms.AutoGeneration {
-	using System;
-
 	/// <summary>
 	/// 対象を扱える最初のファクトリがコントローラを作る、ファクトリの連鎖。
 	/// </summary>
@@ -18,9 +16,6 @@ namespace Velnelia.Windows.Forms.AutoGeneration {
 		public Controller Create(object target) {
 			if(this.IsTarget(target)) {
 				return this.DoCreate(target);
-			}
-			if(this.Next == null) {
-				throw new ArgumentException("コントローラを作れません: " + target.GetType().FullName);
 			}
 			return this.Next.Create(target);
 		}

@@ -607,8 +607,10 @@ Public Class BrowseList
     End Sub
 
     Private Sub PictureDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureDelete.Click
-        ' The selection is copied first: removing an item changes SelectedItems (under Mono it
-        ' clears the whole selection), so a For Each over that collection would fail partway.
+        ' The selection is copied first: removing an item changes SelectedItems, so a For Each
+        ' over that collection would fail partway. Under Mono the other selected indices are not
+        ' shifted down when an entry is removed, so the selection slides onto the entries after
+        ' them, and removing SelectedItem until none is left would remove unselected entries.
         ' ItemRemoved is raised once per removed entry.
         For Each Item As Object In New ArrayList(ListBox1.SelectedItems)
             ListBox1.Items.Remove(Item)

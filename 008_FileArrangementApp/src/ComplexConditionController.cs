@@ -12,6 +12,7 @@ namespace FileArrangement.App
     public class ComplexConditionController : Controller
     {
         private readonly List<Controller> ConditionControllers = new List<Controller>();
+        private string TitleTextStore = string.Empty;
 
         public ComplexConditionController(object target, FormHelper formHelper)
             : base(target)
@@ -21,7 +22,11 @@ namespace FileArrangement.App
 
         public FormHelper FormHelper { get; private set; }
 
-        public string TitleText { get; set; }
+        protected string TitleText
+        {
+            get { return TitleTextStore; }
+            set { TitleTextStore = value; }
+        }
 
         private ComplexCondition CastedTarget
         {

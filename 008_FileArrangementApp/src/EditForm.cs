@@ -22,8 +22,10 @@ namespace FileArrangement.App
             this.Controls.Add(this.ControllersPanel);
             this.Controls.Add(this.OKCancelPanel1);
 
+            this.OKCancelPanel1.OKButton.Text = "OK(&O)";
             this.OKCancelPanel1.OKButton.Click += new EventHandler(this.okCancelPanel1_OKButton_Click);
-            this.OKCancelPanel1.CancelButton.Click += delegate { this.DialogResult = DialogResult.Cancel; };
+            this.OKCancelPanel1.CancelButton.Text = "Cancel(&C)";
+            this.OKCancelPanel1.CancelButton.Click += new EventHandler(this.okCancelPanel1_CancelButton_Click);
         }
 
         public FormHelper FormHelper { get; set; }
@@ -50,6 +52,11 @@ namespace FileArrangement.App
                 controller.UpdateToTarget();
             }
             this.DialogResult = DialogResult.OK;
+        }
+
+        private void okCancelPanel1_CancelButton_Click(object sender, EventArgs e)
+        {
+            this.DialogResult = DialogResult.Cancel;
         }
     }
 }

@@ -4,7 +4,7 @@ using System.Resources;
 namespace FileArrangement.App.Properties
 {
     /// <summary>
-    /// The icons of the tool bars, from Resources.resx.
+    /// ツールバーのアイコン。Resources.resx から読み込む。
     /// </summary>
     internal static class Resources
     {

@@ -41,9 +41,8 @@ namespace FileArrangement.Tests
 
         private static string SaveRuleSet(TestFolder folder, string app, string name)
         {
-            RuleSet ruleSet = folder.RuleSet(new RegExCondition { Pattern = @"\.txt$" }, "",
+            RuleSet ruleSet = folder.RuleSet(new RegExCondition { Pattern = @"\.txt$" }, "moved_<name><ext>",
                 new Plugins.Common.FileNameElementsMacroEffect());
-            ruleSet.Rules[0].NewNamePattern = "moved_<name><ext>";
             new HostHelper().GetXmlSerializer().Serialize(ruleSet, Path.Combine(app, "RuleSets", name + ".fars"));
             return "./RuleSets/" + name + ".fars";
         }

@@ -131,10 +131,13 @@ Public Class BrowseList
     Public ReadOnly Property FileName() As String
         Get
             ' A value comes only in File mode with an entry selected. It is the selected text
-            ' after its last backslash, for example "C:\data\a.txt" gives "a.txt".
+            ' after its last backslash, for example "C:\data\a.txt" gives "a.txt", or the whole
+            ' text when it has no backslash.
             If _browseType = BrowseTypes.File And ListBox1.SelectedIndex > -1 Then
                 If ListBox1.SelectedItem.IndexOf("\") > -1 Then
                     Return (Text.Substring(Text.LastIndexOf("\") + 1))
+                Else
+                    Return Text
                 End If
             Else
                 Return ""
@@ -538,20 +541,22 @@ Public Class BrowseList
 #Region " Controller Functions "
     Private Sub BrowseForFile()
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            ' The duplicate test ignores case, so "C:\A" and "c:\a" count as the same entry
-            ' and only the first is kept.
-            If ListBox1.FindStringExact(OpenFileDialog1.FileName) = -1 Then
-                If FilenameOnly = True Then
-                    ' Keeps the text after the last backslash, so "C:\data\a.txt" becomes
-                    ' "a.txt". With no backslash, LastIndexOf gives -1 and Substring(0) keeps
-                    ' the whole name.
-                    ListBox1.Items.Add(OpenFileDialog1.FileName.Substring(OpenFileDialog1.FileName.LastIndexOf("\") + 1))
-                    RaiseEvent ItemAdded(Me, EventArgs.Empty)
-                Else
-                    ListBox1.Items.Add(OpenFileDialog1.FileName)
-                    RaiseEvent ItemAdded(Me, EventArgs.Empty)
+            ' The duplicate test compares the text that would be stored and ignores case, so
+            ' "C:\A" and "c:\a" count as the same entry and only the first is kept.
+            For Each Item As String In OpenFileDialog1.FileNames
+                If ListBox1.FindStringExact(If(FilenameOnly, Item.Substring(Item.LastIndexOf("\") + 1), Item)) = -1 Then
+                    If FilenameOnly = True Then
+                        ' Keeps the text after the last backslash, so "C:\data\a.txt" becomes
+                        ' "a.txt". With no backslash, LastIndexOf gives -1 and Substring(0) keeps
+                        ' the whole name.
+                        ListBox1.Items.Add(Item.Substring(Item.LastIndexOf("\") + 1))
+                        RaiseEvent ItemAdded(Me, EventArgs.Empty)
+                    Else
+                        ListBox1.Items.Add(Item)
+                        RaiseEvent ItemAdded(Me, EventArgs.Empty)
+                    End If
                 End If
-            End If
+            Next Item
         End If
     End Sub
 
@@ -683,7 +688,7 @@ Public Class BrowseList
         FileList = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
         Dim Item As String
         For Each Item In FileList
-            If ListBox1.FindStringExact(Item) = -1 Then
+            If ListBox1.FindStringExact(If(FilenameOnly And BrowseType = BrowseTypes.File, Item.Substring(Item.LastIndexOf("\") + 1), Item)) = -1 Then
                 ' The name is shortened only in File mode. In Folder mode full paths are kept
                 ' even when FilenameOnly is True.
                 If FilenameOnly = True And BrowseType = BrowseTypes.File Then

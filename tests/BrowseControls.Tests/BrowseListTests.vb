@@ -28,7 +28,30 @@ Public Class BrowseListTests
             Assert.Equal("", control.FileName)
             control.BrowseType = BrowseList.BrowseList.BrowseTypes.File
             Assert.Equal("a.txt", control.FileName)
+            control.Items.Add("b.txt")
+            control.SelectedIndex = 1
+            Assert.Equal("b.txt", control.FileName)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub EveryFilePickedInTheDialogIsAdded()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim a As String = IO.Path.Combine(folder, "a.txt"), b As String = IO.Path.Combine(folder, "b.txt")
+        IO.File.WriteAllText(a, "")
+        IO.File.WriteAllText(b, "")
+        Using control As New BrowseList.BrowseList()
+            Dim added As Integer = 0
+            AddHandler control.ItemAdded, Sub(sender, e) added += 1
+            control.BrowseType = BrowseList.BrowseList.BrowseTypes.File
+            control.MultiSelect = True
+            PickInNextDialog(String.Format("""{0}"" ""{1}""", a, b))
+            Click(Find(control, "PictureAdd"))
+            Assert.Equal(New Object() {a, b}, control.Items.Cast(Of Object)().ToArray())
+            Assert.Equal(2, added)
+        End Using
+        IO.Directory.Delete(folder, True)
     End Sub
 
     <Fact>

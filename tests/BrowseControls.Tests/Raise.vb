@@ -16,4 +16,19 @@ Module Raise
         Dim args As New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
         GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, New Object() {args})
     End Sub
+
+    ''' <summary>
+    ''' Once the next modal dialog is open, types the names into its first editable combo box
+    ''' and presses its accept button, as a user picking files does.
+    ''' </summary>
+    Public Sub PickInNextDialog(ByVal names As String)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub(sender, e)
+                                   timer.Dispose()
+                                   Dim dialog As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                                   dialog.Controls.OfType(Of ComboBox)().First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = names
+                                   CType(dialog.AcceptButton, Button).PerformClick()
+                               End Sub
+        timer.Start()
+    End Sub
 End Module

@@ -147,7 +147,7 @@ namespace Velnelia.IO {
 			RegistryKey key3 = key2.CreateSubKey(@"shell\open\command");
 			key3.SetValue("", builder.ToString());
 			key3.Close();
-
+			key2.Close();
 		}
 
 		/// <summary>

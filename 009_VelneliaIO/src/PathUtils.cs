@@ -76,7 +76,7 @@ namespace Velnelia.IO {
 
 			fullPath = PathUtils.ExcludeTrailingPathDelimiter(fullPath);
 			int lastDelimiterPosition = fullPath.LastIndexOf(Path.DirectorySeparatorChar.ToString());
-			if(lastDelimiterPosition == 0) {
+			if(lastDelimiterPosition <= 0) {
 				throw new ArgumentException();
 			}
 			return fullPath.Substring(0, lastDelimiterPosition);

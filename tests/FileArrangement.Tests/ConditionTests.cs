@@ -1,4 +1,5 @@
 using System.IO;
+using System.Runtime.Serialization.Formatters.Binary;
 using FileArrangement.Plugins.Common;
 using Velnelia.IO.FileManipulation;
 using Xunit;
@@ -42,6 +43,18 @@ namespace FileArrangement.Tests
             Assert.False(new RegExCondition { Pattern = @"^report\.txt$", IgnoreCase = false }.IsMatch(Report));
             Assert.False(new RegExCondition { Pattern = "Dir.Report" }.IsMatch(Report));
             Assert.True(new RegExCondition { Pattern = "Dir.Report", OnlyNameMatching = false }.IsMatch(Report));
+        }
+
+        [Fact]
+        public void ConditionsMarkedSerializableSurviveBinarySerialization()
+        {
+            BinaryFormatter formatter = new BinaryFormatter();
+            using (MemoryStream stream = new MemoryStream())
+            {
+                formatter.Serialize(stream, new AndCondition { new RegExCondition { Pattern = @"^report\.txt$" } });
+                stream.Position = 0;
+                Assert.True(((ICondition)formatter.Deserialize(stream)).IsMatch(Report));
+            }
         }
 
         [Fact]

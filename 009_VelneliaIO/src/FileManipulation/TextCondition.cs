@@ -1,6 +1,8 @@
 namespace Velnelia.IO.FileManipulation {
+	using System;
 	using System.IO;
 
+	[Serializable]
 	public abstract class TextCondition: ICondition {
 		private string PatternStore;
 		public string Pattern {

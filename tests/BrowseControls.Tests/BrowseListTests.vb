@@ -46,6 +46,7 @@ Public Class BrowseListTests
             AddHandler control.ItemAdded, Sub(sender, e) added += 1
             control.BrowseType = BrowseList.BrowseList.BrowseTypes.File
             control.MultiSelect = True
+            control.InitialDirectoy = folder
             PickInNextDialog(String.Format("""{0}"" ""{1}""", a, b))
             Click(Find(control, "PictureAdd"))
             Assert.Equal(New Object() {a, b}, control.Items.Cast(Of Object)().ToArray())

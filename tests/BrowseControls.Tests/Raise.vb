@@ -19,15 +19,24 @@ Module Raise
 
     ''' <summary>
     ''' Once the next modal dialog is open, types the names into its first editable combo box
-    ''' and presses its accept button, as a user picking files does.
+    ''' and presses its accept button, as a user picking files does. A dialog still open at the
+    ''' next tick (a message box, say) is closed, so that the test fails instead of waiting.
     ''' </summary>
     Public Sub PickInNextDialog(ByVal names As String)
         Dim timer As New Timer With {.Interval = 200}
+        Dim accepted As Boolean = False
         AddHandler timer.Tick, Sub(sender, e)
-                                   timer.Dispose()
+                                   If accepted OrElse Application.OpenForms.Count = 0 Then
+                                       timer.Dispose()
+                                       For Each open As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToArray()
+                                           open.Close()
+                                       Next
+                                       Return
+                                   End If
+                                   accepted = True
                                    Dim dialog As Form = Application.OpenForms(Application.OpenForms.Count - 1)
                                    dialog.Controls.OfType(Of ComboBox)().First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = names
-                                   CType(dialog.AcceptButton, Button).PerformClick()
+                                   dialog.BeginInvoke(New MethodInvoker(AddressOf CType(dialog.AcceptButton, Button).PerformClick))
                                End Sub
         timer.Start()
     End Sub

@@ -355,14 +355,13 @@ namespace FileArrangement.App
             }
 
             RuleSetRunner runner = new RuleSetRunner(mode);
-            AtMarkIT.Windows.Forms.WaitDialog dialog = new AtMarkIT.Windows.Forms.WaitDialog();
-            dialog.Owner = this;
-            dialog.MainMsg = "進行状況";
-            dialog.ProgressMax = selectedItems.Count;
-            dialog.ProgressMin = 0;
-            dialog.ProgressStep = 1;
-            dialog.ProgressValue = 0;
-            AtMarkIT.Windows.Forms.WaitDialog form = dialog;
+            AtMarkIT.Windows.Forms.WaitDialog form = new AtMarkIT.Windows.Forms.WaitDialog();
+            form.Owner = this;
+            form.MainMsg = "進行状況";
+            form.ProgressMax = selectedItems.Count;
+            form.ProgressMin = 0;
+            form.ProgressStep = 1;
+            form.ProgressValue = 0;
             this.Enabled = false;
             try
             {
@@ -515,14 +514,13 @@ namespace FileArrangement.App
             }
 
             this.Enabled = false;
-            AtMarkIT.Windows.Forms.WaitDialog dialog = new AtMarkIT.Windows.Forms.WaitDialog();
-            dialog.Owner = this;
-            dialog.MainMsg = "進行状況";
-            dialog.ProgressMax = 1;
-            dialog.ProgressMin = 0;
-            dialog.ProgressStep = 1;
-            dialog.ProgressValue = 0;
-            AtMarkIT.Windows.Forms.WaitDialog form = dialog;
+            AtMarkIT.Windows.Forms.WaitDialog form = new AtMarkIT.Windows.Forms.WaitDialog();
+            form.Owner = this;
+            form.MainMsg = "進行状況";
+            form.ProgressMax = 1;
+            form.ProgressMin = 0;
+            form.ProgressStep = 1;
+            form.ProgressValue = 0;
 
             try
             {

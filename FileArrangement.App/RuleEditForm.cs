@@ -226,9 +226,7 @@ namespace FileArrangement.App
 
         private void PasteToolStripButton_Click(object sender, EventArgs e)
         {
-            var clipboard = FormHelper.ClipBoard.Value;
-
-            var effect = clipboard as IEffect;
+            var effect = FormHelper.ClipBoard.Value as IEffect;
             if (effect != null)
             {
                 var item = new ListBoxItem(effect.Clone());

@@ -57,7 +57,7 @@ namespace FileArrangement.App
 
 			foreach (var rule in RulesListBox.Items)
 			{
-				Target.Rules.Add((Rule)(((Rule)rule).Clone()));
+				Target.Rules.Add(((Rule)rule).Clone());
 			}
 
 			Target.SourceDirectories.Clear();

@@ -37,8 +37,7 @@ namespace FileArrangement.Plugins.Common
         {
             if (macro == NowMacro)
             {
-                var now = DateTime.Now;
-                return now.ToString(Format);
+                return DateTime.Now.ToString(Format);
             }
             return File.GetCreationTime(sourcePath).ToString(Format);
         }

@@ -59,8 +59,7 @@ namespace FileArrangement.Plugins.Common
         {
             var entryAssembly = System.Reflection.Assembly.GetExecutingAssembly();
             var pluginsDir = Directory.GetParent(entryAssembly.Location);
-            var fileName = PathUtils.Combine(pluginsDir.FullName, "RegExMacroEffectPatternHistory.dat");
-            return fileName;
+            return PathUtils.Combine(pluginsDir.FullName, "RegExMacroEffectPatternHistory.dat");
         }
     }
 }

@@ -164,12 +164,10 @@ namespace FileArrangement
 
 		public Yaowi.Common.Serialization.XmlSerializer GetXmlSerializer()
 		{
-			Yaowi.Common.Serialization.XmlSerializer ret;
 			Yaowi.Common.Serialization.XmlSerializer serializer = new Yaowi.Common.Serialization.XmlSerializer();
 			serializer.SerializationIgnoredAttributeType = typeof(XmlIgnoreAttribute);
 			serializer.IgnoreSerializableAttribute = true;
-			ret = serializer;
-			return ret;
+			return serializer;
 		}
 	}
 }

@@ -114,20 +114,17 @@ namespace FileArrangement
 
 		public Rule Clone()
 		{
-			Rule ret;
 			Rule clone = new Rule();
 			clone.Name = Name;
 			clone.Destination = Destination;
 			clone.NewNamePattern = NewNamePattern;
 			clone.Condition = Condition.Clone();
 
-			ret = clone;
-
 			foreach (IEffect effect in Effects)
 			{
-				ret.Effects.Add(effect.Clone());
+				clone.Effects.Add(effect.Clone());
 			}
-			return ret;
+			return clone;
 		}
 
 		public override string ToString()

@@ -27,7 +27,7 @@ namespace Velnelia.IO {
 
 		public bool Modified { get; set; }
 		private void SetItem(T value) {
-			if((object) value == null) {
+			if(value == null) {
 				throw new ArgumentNullException("value");
 			}
 

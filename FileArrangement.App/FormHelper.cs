@@ -30,7 +30,7 @@ namespace FileArrangement.App
 
         public string ShowNameInputBox(string prompt)
         {
-            string result = Microsoft.VisualBasic.Interaction.InputBox(prompt, "名前を入力して下さい"); ;
+            string result = Microsoft.VisualBasic.Interaction.InputBox(prompt, "名前を入力して下さい");
             result = result.Trim();
             return result;
         }

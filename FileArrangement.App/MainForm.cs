@@ -75,7 +75,7 @@ namespace FileArrangement.App
 
         private void SetUp()
         {
-            this.InformationLabeledTextBox.TextBox.MaxLength = 3001_0000;
+            this.InformationLabeledTextBox.TextBox.MaxLength = 30010000;
             this.HostHelper.SetUp();
             this.LoadRuleSets();
             this.SetUpRuleSetInformationsLabeledFilterListBox();

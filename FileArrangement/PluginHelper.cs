@@ -54,7 +54,7 @@ namespace FileArrangement
 		private static bool HasDefaultConstructor(Type type)
 		{
 			ConstructorInfo constructor = type.GetConstructor(Type.EmptyTypes);
-			return !(constructor == null);
+			return constructor != null;
 		}
 
 		private static TypeInformation CreateTypeInformation(Type type, string location)

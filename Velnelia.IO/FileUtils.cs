@@ -106,14 +106,12 @@ namespace Velnelia.IO {
 			foreach(string file in files) {
 				ForceDeleteFile(file);
 			}
-			{
-				string[] directories = Directory.GetDirectories(path);
-				foreach(string directory in directories) {
-					ForceDeleteDirectory(directory);
-				}
-				ChangeAttributesToWritable(path);
-				Directory.Delete(path, true);
+			string[] directories = Directory.GetDirectories(path);
+			foreach(string directory in directories) {
+				ForceDeleteDirectory(directory);
 			}
+			ChangeAttributesToWritable(path);
+			Directory.Delete(path, true);
 		}
 
 		public static void ForceDeleteFileOrDirectory(string path) {

@@ -138,24 +138,24 @@ namespace FileArrangement.App
 				return;
 			}
 
-			var ruleSet = (Rule)(RulesListBox.SelectedItem);
+			var rule = (Rule)(RulesListBox.SelectedItem);
 
 			using (var f = new RuleEditForm())
 			{
 				f.FormHelper = this.FormHelper;
 				f.HostHelper = this.HostHelper;
 
-				f.Target = ruleSet;
+				f.Target = rule;
 
 				if (f.ShowDialog() == DialogResult.OK)
 				{
-					UpdateRuleSetListBox();
+					UpdateRulesListBox();
 					RulesListBox.Select();
 				}
 			}
 		}
 
-		private void UpdateRuleSetListBox()
+		private void UpdateRulesListBox()
 		{
 
 			int selectedIndex = RulesListBox.SelectedIndex;

@@ -57,8 +57,8 @@ namespace FileArrangement.Plugins.Common
 
         private string GetFileName()
         {
-            var entryAssembly = System.Reflection.Assembly.GetExecutingAssembly();
-            var pluginsDir = Directory.GetParent(entryAssembly.Location);
+            var pluginAssembly = System.Reflection.Assembly.GetExecutingAssembly();
+            var pluginsDir = Directory.GetParent(pluginAssembly.Location);
             return PathUtils.Combine(pluginsDir.FullName, "RegExMacroEffectPatternHistory.dat");
         }
     }
